@@ -24,7 +24,7 @@ Partial Public Class Form1
     ''' The database file is pwd.sdf in the folder of the running assembly; creation and connection
     ''' both use this path.
     ''' </summary>
-    Private dbPath As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase.ToString()) + "\pwd.sdf"    '宣告資料庫路徑
+    Private dbPath As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(New Uri(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase).LocalPath), "pwd.sdf")    '宣告資料庫路徑
 
 #Region "資料庫開啟/連線/新增=================================================="
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -42,7 +42,7 @@ Partial Public Class Form1
         ConnectSqlCeDB(dbPath, "YOUR_DB_PASSWORD")
     End Sub
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-
+        CreatSqlCeDb(dbPath, "YOUR_DB_PASSWORD")
     End Sub
     Public Sub CreatSqlCeDb(ByVal pathStr As String, ByVal pwdStr As String)
         '創立資料庫副程式(資料庫路徑, 資料庫密碼)
