@@ -92,6 +92,7 @@ Partial Public Class Form1
 
 
             DGrid1.DataSource = myds.Tables("1a")
+            lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
 
             connTest.Close()
         Catch ex As Exception
@@ -133,6 +134,7 @@ Partial Public Class Form1
 
 
         DGrid1.DataSource = myds.Tables("1a")
+        lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
 
         connTest.Close()
 
