@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ' Shows a program's form as its user sees it and closes each message box that it opens, keeping
-' the boxes' texts in Messages.
+' the boxes' texts in Messages (Mono's message box holds its text in the field msgbox_text).
 Public Class Driver
     Implements IDisposable
 
