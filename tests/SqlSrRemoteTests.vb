@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Net
+Imports System.Net.NetworkInformation
 Imports System.Net.Sockets
 Imports SqlSrRemote
 
@@ -35,10 +36,18 @@ Public Class SqlSrRemoteTests
     Private ReadOnly form As New Form1
     Private ReadOnly user As New Driver(form)
     Private ReadOnly source As String
+    Private ReadOnly port As Integer
 
     Public Sub New(ByVal server As Server)
-        source = $"127.0.0.1\SQLEXPRESS,{server.Port}"
+        port = server.Port
+        source = $"127.0.0.1\SQLEXPRESS,{port}"
     End Sub
+
+    ' The connections to the stand-in that are still open once SqlClient has let go of its idle ones.
+    Private Function OpenConnections() As Integer
+        SqlClient.SqlConnection.ClearAllPools()
+        Return IPGlobalProperties.GetIPGlobalProperties().GetActiveTcpConnections().Count(Function(tcp) tcp.RemoteEndPoint.Port = port AndAlso tcp.State = TcpState.Established)
+    End Function
 
     Private Sub Connect()
         form.Controls("DataSource").Text = source
@@ -57,9 +66,11 @@ Public Class SqlSrRemoteTests
     Public Sub StartCentresTheWindowAndConnectListsMasterAndTheCreatedDataBase()
         Using user
             Assert.Equal(CInt((Screen.PrimaryScreen.Bounds.Width - form.Width) / 2), form.Left)
+            Dim open As Integer = OpenConnections()
             form.Controls("DataSource").Text = source
             form.TxbDatabaseName.Text = "shipdb"
             form.BtnCreateDatabase.PerformClick()
+            Assert.Equal(open, OpenConnections())
             Connect()
             Assert.Equal({"database create success!", "Connect to Remote DB successfully"}, user.Messages)
             Assert.Equal({"master", "shipdb"}, DataBases().OrderBy(Function(name) name))
@@ -81,11 +92,13 @@ Public Class SqlSrRemoteTests
     <Fact>
     Public Sub TableJobsRunTheirStatementsAndShowTheTable()
         Using user
+            Dim open As Integer = OpenConnections()
             Connect()
             form.Controls("comboBox1").Text = "master"
             form.TextBox1.Text = "ships"
             form.BtnCreateTable.PerformClick()
             Assert.Equal("create table success!", user.Messages.Last())
+            Assert.Equal(open + 1, OpenConnections())   ' connect's own stays open until show
             form.TxBaddData.Text = "(1,900)"
             form.BtnInsertData.PerformClick()
             form.TxBaddData.Text = "(2,800)"
@@ -103,8 +116,12 @@ Public Class SqlSrRemoteTests
             Assert.Equal({"1/555"}, Grid())
             form.Button3.PerformClick()
             Assert.Equal("database delete success!", user.Messages.Last())
-            form.Button2.PerformClick()
-            Assert.Contains("no such table: ships", user.Messages.Last())
+            Assert.Equal(open, OpenConnections())
+            For Each job As Button In {form.Button2, form.BtnDataname, form.BtnDeleteData, form.BtnUpdateData}
+                job.PerformClick()
+            Next
+            Assert.Equal(4, user.Messages.Where(Function(message) message.Contains("no such table: ships")).Count())
+            Assert.Equal(open, OpenConnections())
         End Using
     End Sub
 End Class

@@ -116,6 +116,7 @@ Partial Public Class Form1
                 ' The count equals the rows read; an empty table shows 0.
                 count = count + 1
             Loop
+            dataReader.Close()
             DGrid1.DataSource = dataTable
             lblDbcount.Text = CStr(count)
 

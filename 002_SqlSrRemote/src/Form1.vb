@@ -40,6 +40,7 @@ Partial Public Class Form1
             connectString += "Password=" + pwd.Text + ";"
 
             connectStr = connectString
+            If connRemote IsNot Nothing Then connRemote.Close()
             connRemote = New SqlClient.SqlConnection(connectStr)
             connRemote.Open()
         Catch ex As Exception
@@ -82,19 +83,20 @@ Partial Public Class Form1
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
             remoteServer = connectStr
-            Dim connTest As New SqlClient.SqlConnection(connectStr)
-            connTest.Open()
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
-            Dim SQL As String = " Select * from " + TextBox1.Text
-            myda = New SqlClient.SqlDataAdapter(SQL, connTest)
-            myds = New DataSet
-            myda.Fill(myds, "1a")
+                Dim SQL As String = " Select * from " + TextBox1.Text
+                myda = New SqlClient.SqlDataAdapter(SQL, connTest)
+                myds = New DataSet
+                myda.Fill(myds, "1a")
 
 
-            DGrid1.DataSource = myds.Tables("1a")
-            lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
+                DGrid1.DataSource = myds.Tables("1a")
+                lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
 
-            connTest.Close()
+                connTest.Close()
+            End Using
         Catch ex As Exception
             MessageBox.Show(ex.Message)
         End Try
@@ -124,19 +126,24 @@ Partial Public Class Form1
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
         remoteServer = connectStr
-        Dim connTest As New SqlClient.SqlConnection(connectStr)
-        connTest.Open()
+        Try
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
-        Dim SQL As String = " Select * from " + TextBox1.Text + " where " + TxBdataname.Text
-        myda = New SqlClient.SqlDataAdapter(SQL, connTest)
-        myds = New DataSet
-        myda.Fill(myds, "1a")
+                Dim SQL As String = " Select * from " + TextBox1.Text + " where " + TxBdataname.Text
+                myda = New SqlClient.SqlDataAdapter(SQL, connTest)
+                myds = New DataSet
+                myda.Fill(myds, "1a")
 
 
-        DGrid1.DataSource = myds.Tables("1a")
-        lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
+                DGrid1.DataSource = myds.Tables("1a")
+                lblDbcount.Text = CStr(myds.Tables("1a").Rows.Count)
 
-        connTest.Close()
+                connTest.Close()
+            End Using
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
 
     End Sub
 
@@ -153,14 +160,15 @@ Partial Public Class Form1
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
             remoteServer = connectStr
-            Dim connTest As New SqlClient.SqlConnection(connectStr)
-            connTest.Open()
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
-            Dim SQL As String = "Insert Into " + TextBox1.Text + " Values " + TxBaddData.Text
-            cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
-            cmdSQL.ExecuteNonQuery()
+                Dim SQL As String = "Insert Into " + TextBox1.Text + " Values " + TxBaddData.Text
+                cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
-            connTest.Close()
+                connTest.Close()
+            End Using
 
             Button2_Click(sender, e)
 
@@ -182,16 +190,21 @@ Partial Public Class Form1
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
         remoteServer = connectStr
-        Dim connTest As New SqlClient.SqlConnection(connectStr)
-        connTest.Open()
+        Try
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
-        Dim SQL As String = "delete from " + TextBox1.Text + " where " + TxBdeleteData.Text
-        cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
-        cmdSQL.ExecuteNonQuery()
+                Dim SQL As String = "delete from " + TextBox1.Text + " where " + TxBdeleteData.Text
+                cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
-        connTest.Close()
+                connTest.Close()
+            End Using
 
-        Button2_Click(sender, e)
+            Button2_Click(sender, e)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
 
     End Sub
 
@@ -207,14 +220,19 @@ Partial Public Class Form1
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
         remoteServer = connectStr
-        Dim connTest As New SqlClient.SqlConnection(connectStr)
-        connTest.Open()
-        Dim SQL As String = "Update " + TextBox1.Text + " set " + TxBchangeData.Text
-        cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
-        cmdSQL.ExecuteNonQuery()
+        Try
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
+                Dim SQL As String = "Update " + TextBox1.Text + " set " + TxBchangeData.Text
+                cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
-        connTest.Close()
-        Button2_Click(sender, e)
+                connTest.Close()
+            End Using
+            Button2_Click(sender, e)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
 
@@ -233,14 +251,15 @@ Partial Public Class Form1
         Try
             Dim remoteServer As String
             remoteServer = connectStr
-            Dim connTest As New SqlClient.SqlConnection(connectStr)
-            connTest.Open()
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
-            Dim SQL3 As String = "CREATE" + " TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
-            Dim myda3 As New SqlClient.SqlCommand(SQL3, connTest)
-            myda3.ExecuteNonQuery()
+                Dim SQL3 As String = "CREATE" + " TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
+                Dim myda3 As New SqlClient.SqlCommand(SQL3, connTest)
+                myda3.ExecuteNonQuery()
 
-            connection.Close()
+                connTest.Close()
+            End Using
             MessageBox.Show("create table success!")
 
         Catch ex As Exception
@@ -269,15 +288,16 @@ Partial Public Class Form1
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
             remoteServer = connectStr
-            Dim connTest As New SqlClient.SqlConnection(connectStr)
-            connTest.Open()
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
 
 
-            Dim SQL2 As String = "CREATE DATABASE " + TxbDatabaseName.Text
-            myda2 = New SqlClient.SqlCommand(SQL2, connTest)
-            myda2.ExecuteNonQuery()
+                Dim SQL2 As String = "CREATE DATABASE " + TxbDatabaseName.Text
+                myda2 = New SqlClient.SqlCommand(SQL2, connTest)
+                myda2.ExecuteNonQuery()
 
-            connection.Close()
+                connTest.Close()
+            End Using
             MessageBox.Show("database create success!")
 
         Catch ex As Exception
@@ -300,13 +320,14 @@ Partial Public Class Form1
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
             remoteServer = connectStr
-            Dim connTest As New SqlClient.SqlConnection(connectStr)
-            connTest.Open()
-            Dim SQL2 As String = "DROP TABLE " + TextBox1.Text
-            myda2 = New SqlClient.SqlCommand(SQL2, connTest)
-            myda2.ExecuteNonQuery()
+            Using connTest As New SqlClient.SqlConnection(connectStr)
+                connTest.Open()
+                Dim SQL2 As String = "DROP TABLE " + TextBox1.Text
+                myda2 = New SqlClient.SqlCommand(SQL2, connTest)
+                myda2.ExecuteNonQuery()
 
-            connection.Close()
+                connTest.Close()
+            End Using
             MessageBox.Show("database delete success!")
 
         Catch ex As Exception

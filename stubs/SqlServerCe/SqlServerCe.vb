@@ -113,6 +113,10 @@ Namespace Global.System.Data.SqlServerCe
                 Return reader(name)
             End Get
         End Property
+
+        Public Sub Close()
+            reader.Close()
+        End Sub
     End Class
 
 End Namespace
