@@ -236,7 +236,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateTable.Click
+    Private Sub BtnCreateTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateTable.Click
         Dim mycmd As New SqlClient.SqlCommand()
         Dim iPos As Integer
 
@@ -254,9 +254,9 @@ Partial Public Class Form1
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
-                Dim SQL3 As String = "CREATE" + " TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
-                Dim myda3 As New SqlClient.SqlCommand(SQL3, connTest)
-                myda3.ExecuteNonQuery()
+                Dim SQL As String = "CREATE" + " TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
+                Dim cmdSQL As New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
                 connTest.Close()
             End Using
@@ -274,12 +274,12 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button3_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateDatabase.Click
+    Private Sub BtnCreateDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateDatabase.Click
         Dim sMystr As String = "aaaaa"
         Try
             Dim mycmd As New SqlClient.SqlCommand()
             Dim iPos As Integer
-            Dim myda2 As SqlClient.SqlCommand
+            Dim cmdSQL As SqlClient.SqlCommand
             Dim remoteServer As String
             iPos = 0
             Dim connectStr As String = ""
@@ -292,9 +292,9 @@ Partial Public Class Form1
                 connTest.Open()
 
 
-                Dim SQL2 As String = "CREATE DATABASE " + TxbDatabaseName.Text
-                myda2 = New SqlClient.SqlCommand(SQL2, connTest)
-                myda2.ExecuteNonQuery()
+                Dim SQL As String = "CREATE DATABASE " + TxbDatabaseName.Text
+                cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
                 connTest.Close()
             End Using
@@ -306,12 +306,12 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button3_Click_3(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
         Dim sMystr As String = "aaaaa"
         Try
             Dim mycmd As New SqlClient.SqlCommand()
             Dim iPos As Integer
-            Dim myda2 As SqlClient.SqlCommand
+            Dim cmdSQL As SqlClient.SqlCommand
             Dim remoteServer As String
             iPos = 0
             Dim connectStr As String = ""
@@ -322,9 +322,9 @@ Partial Public Class Form1
             remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
-                Dim SQL2 As String = "DROP TABLE " + TextBox1.Text
-                myda2 = New SqlClient.SqlCommand(SQL2, connTest)
-                myda2.ExecuteNonQuery()
+                Dim SQL As String = "DROP TABLE " + TextBox1.Text
+                cmdSQL = New SqlClient.SqlCommand(SQL, connTest)
+                cmdSQL.ExecuteNonQuery()
 
                 connTest.Close()
             End Using
