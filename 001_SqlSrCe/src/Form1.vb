@@ -94,7 +94,6 @@ Partial Public Class Form1
         Dim dataReader As SqlCeDataReader       '宣告SQL Server CE Data Reader(讀資料庫)
         Dim dataTable As DataTable              '宣告Data Table(資料表)
         Dim dataRow As DataRow                  '宣告Data Row(資料表行)
-        Dim sqlDataSet As DataSet               '宣告Data Set(資料表群)
         Dim count As Integer = 0                '計算資料比數
 
         Try

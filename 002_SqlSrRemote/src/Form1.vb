@@ -29,19 +29,14 @@ Partial Public Class Form1
         Dim da As SqlClient.SqlDataAdapter = Nothing    '遠端ADO Adapter 物件
         Dim cmd As String
         Dim ds As DataSet
-        Dim ds2 As DataSet = Nothing
         Dim dt As DataTable
-        Dim ID As String
-        Dim tel As String
-        Dim connectStr As String
         Try
             connectString += "server=" + DataSource.Text + ";"
             connectString += "User Id=" + UserID.Text + ";"
             connectString += "Password=" + pwd.Text + ";"
 
-            connectStr = connectString
             If connRemote IsNot Nothing Then connRemote.Close()
-            connRemote = New SqlClient.SqlConnection(connectStr)
+            connRemote = New SqlClient.SqlConnection(connectString)
             connRemote.Open()
         Catch ex As Exception
             MessageBox.Show("Connect Database Error : " + ex.Message)
@@ -58,9 +53,7 @@ Partial Public Class Form1
         comboBox1.Items.Clear()
         For Each row As DataRow In dt.Rows
             For Each column As DataColumn In dt.Columns
-                ID = column.ColumnName
-                tel = row(column).ToString
-                comboBox1.Items.Add(tel)
+                comboBox1.Items.Add(row(column).ToString)
             Next
         Next
         comboBox1.SelectedIndex = 0
@@ -70,19 +63,14 @@ Partial Public Class Form1
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Try
 
-            Dim mycmd As New SqlClient.SqlCommand()
-            Dim iPos As Integer
             Dim myda As SqlClient.SqlDataAdapter
             Dim myds As DataSet
-            Dim remoteServer As String
-            iPos = 0
 
             Dim connectStr As String
             connectStr += "server=" + DataSource.Text + ";"
             connectStr += "User Id=" + UserID.Text + ";"
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
-            remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
@@ -114,18 +102,13 @@ Partial Public Class Form1
 
     Private Sub BtnDataname_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDataname.Click
 
-        Dim mycmd As New SqlClient.SqlCommand()
-        Dim iPos As Integer
         Dim myda As SqlClient.SqlDataAdapter
         Dim myds As DataSet
-        Dim remoteServer As String
-        iPos = 0
         Dim connectStr As String
         connectStr += "server=" + DataSource.Text + ";"
         connectStr += "User Id=" + UserID.Text + ";"
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
-        remoteServer = connectStr
         Try
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
@@ -149,17 +132,12 @@ Partial Public Class Form1
 
     Private Sub BtnAddData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnInsertData.Click
         Try
-            Dim mycmd As New SqlClient.SqlCommand()
-            Dim iPos As Integer
             Dim cmdSQL As SqlClient.SqlCommand
-            Dim remoteServer As String
-            iPos = 0
             Dim connectStr As String
             connectStr += "server=" + DataSource.Text + ";"
             connectStr += "User Id=" + UserID.Text + ";"
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
-            remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
@@ -179,17 +157,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub BtnDeleteData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnDeleteData.Click
-        Dim mycmd As New SqlClient.SqlCommand()
-        Dim iPos As Integer
         Dim cmdSQL As SqlClient.SqlCommand
-        Dim remoteServer As String
-        iPos = 0
         Dim connectStr As String
         connectStr += "server=" + DataSource.Text + ";"
         connectStr += "User Id=" + UserID.Text + ";"
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
-        remoteServer = connectStr
         Try
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
@@ -209,17 +182,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub BtnChangeData_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnUpdateData.Click
-        Dim mycmd As New SqlClient.SqlCommand()
-        Dim iPos As Integer
         Dim cmdSQL As SqlClient.SqlCommand
-        Dim remoteServer As String
-        iPos = 0
         Dim connectStr As String
         connectStr += "server=" + DataSource.Text + ";"
         connectStr += "User Id=" + UserID.Text + ";"
         connectStr += "Password=" + pwd.Text + ";"
         connectStr += "database=" + comboBox1.Text + ";"
-        remoteServer = connectStr
         Try
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
@@ -237,11 +205,6 @@ Partial Public Class Form1
 
 
     Private Sub BtnCreateTable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateTable.Click
-        Dim mycmd As New SqlClient.SqlCommand()
-        Dim iPos As Integer
-
-        iPos = 0
-
         Dim connectStr As String
         connectStr += "server=" + DataSource.Text + ";"
         connectStr += "User Id=" + UserID.Text + ";"
@@ -249,8 +212,6 @@ Partial Public Class Form1
         connectStr += "database=" + comboBox1.Text + ";"
 
         Try
-            Dim remoteServer As String
-            remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
@@ -275,19 +236,13 @@ Partial Public Class Form1
 
 
     Private Sub BtnCreateDatabase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BtnCreateDatabase.Click
-        Dim sMystr As String = "aaaaa"
         Try
-            Dim mycmd As New SqlClient.SqlCommand()
-            Dim iPos As Integer
             Dim cmdSQL As SqlClient.SqlCommand
-            Dim remoteServer As String
-            iPos = 0
             Dim connectStr As String = ""
             connectStr += "server=" + DataSource.Text + ";"
             connectStr += "User Id=" + UserID.Text + ";"
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
-            remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
@@ -307,19 +262,13 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim sMystr As String = "aaaaa"
         Try
-            Dim mycmd As New SqlClient.SqlCommand()
-            Dim iPos As Integer
             Dim cmdSQL As SqlClient.SqlCommand
-            Dim remoteServer As String
-            iPos = 0
             Dim connectStr As String = ""
             connectStr += "server=" + DataSource.Text + ";"
             connectStr += "User Id=" + UserID.Text + ";"
             connectStr += "Password=" + pwd.Text + ";"
             connectStr += "database=" + comboBox1.Text + ";"
-            remoteServer = connectStr
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
                 Dim SQL As String = "DROP TABLE " + TextBox1.Text
