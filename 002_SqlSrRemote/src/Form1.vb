@@ -1,8 +1,7 @@
-Imports system.data.sqlclient
+Imports System.Data.SqlClient
 Partial Public Class Form1
 
     Dim connRemote As SqlClient.SqlConnection      '遠端ADOConnection 物件
-    Dim connectStr As String
 
     Public Sub New()
         MyBase.New()
@@ -11,9 +10,6 @@ Partial Public Class Form1
         InitializeComponent()
 
     End Sub
-
-    Dim connection As New SqlServerCe.SqlCeConnection
-    Dim dt As New DataTable
 
     Public Shared Sub Main()
         System.Windows.Forms.Application.Run(New Form1())
@@ -215,7 +211,7 @@ Partial Public Class Form1
             Using connTest As New SqlClient.SqlConnection(connectStr)
                 connTest.Open()
 
-                Dim SQL As String = "CREATE" + " TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
+                Dim SQL As String = "CREATE TABLE " + TextBox1.Text + "(" + TxbID.Text + ")"
                 Dim cmdSQL As New SqlClient.SqlCommand(SQL, connTest)
                 cmdSQL.ExecuteNonQuery()
 

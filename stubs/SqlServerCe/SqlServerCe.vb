@@ -1,5 +1,5 @@
 ' Stand-in for SQL Server Compact (System.Data.SqlServerCe), which no registry serves for this host.
-' It holds only the members that 001_SqlSrCe and 002_SqlSrRemote call and keeps the database in an
+' It holds only the members that 001_SqlSrCe calls and keeps the database in an
 ' SQLite file through Mono.Data.Sqlite. The Password keyword is not handed on (Debian's SQLite has no
 ' encryption), and a column's nvarchar(n) length is checked as the engine checks it.
 Imports System.IO
